@@ -162,7 +162,7 @@ Partial Class mob_app_item
                 v_dql_incoterm.DataBind()
 
                 v_dql_incoterm.Items.Insert(0, New ListItem("-seleccione-", 0))
-                v_dql_incoterm.SelectedValue = v_dct_items.Rows(row.DataItemIndex()).Item("id_incoterm")
+                v_dql_incoterm.SelectedValue = v_dct_items.Select("id=" & m_dtt_items.Rows(row.DataItemIndex())("id"))(0).Item("id_incoterm")
             Next
             grv_items.Columns(grv_items.Columns.Count - 2).Visible = True
         Else
