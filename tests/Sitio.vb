@@ -44,8 +44,8 @@ Public Class Navegador
             l_dic_campos(Atributo(l_obj_input.Value, "name")) = If(l_str_tipo = "checkbox", "on", Atributo(l_obj_input.Value, "value"))
         Next
         For Each l_obj_select As Match In Regex.Matches(Html, "<select [^>]*name=""([^""]*)""[^>]*>(.*?)</select>", RegexOptions.Singleline)
-            Dim l_obj_opcion As Match = Regex.Match(l_obj_select.Groups(2).Value, "<option selected=""selected"" value=""([^""]*)""|<option value=""([^""]*)""")
-            If l_obj_opcion.Success Then l_dic_campos(l_obj_select.Groups(1).Value) = WebUtility.HtmlDecode(l_obj_opcion.Groups(1).Value & l_obj_opcion.Groups(2).Value)
+            Dim l_arr_opciones As String() = Opciones(l_obj_select.Groups(1).Value)
+            If l_arr_opciones.Length > 0 Then l_dic_campos(l_obj_select.Groups(1).Value) = l_arr_opciones(0)
         Next
         For l_int_i As Integer = 0 To p_arr_cambios.Length - 1 Step 2
             l_dic_campos.Remove(p_arr_cambios(l_int_i))
@@ -67,7 +67,7 @@ Public Class Navegador
     ''' <summary>Values of a list, the chosen one first.</summary>
     Public Function Opciones(ByVal p_str_lista As String) As String()
         Dim l_str_opciones As String = Regex.Match(Html, "<select name=""" & Regex.Escape(p_str_lista) & """.*?</select>", RegexOptions.Singleline).Value
-        Return Regex.Matches(l_str_opciones, "<option (selected=""selected"" )?value=""([^""]*)""").Cast(Of Match)().OrderBy(Function(m) m.Groups(1).Value = "").Select(Function(m) m.Groups(2).Value).ToArray()
+        Return Regex.Matches(l_str_opciones, "<option (selected=""selected"" )?value=""([^""]*)""").Cast(Of Match)().OrderBy(Function(m) m.Groups(1).Value = "").Select(Function(m) WebUtility.HtmlDecode(m.Groups(2).Value)).ToArray()
     End Function
 
     ''' <summary>Rows of a grid, each as its cells' text (tags left out, entities decoded).</summary>
