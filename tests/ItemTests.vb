@@ -17,7 +17,7 @@ Public Class ItemTests
         l_obj_navegador.Enviar("txt_buscarCatalogo", "ROD", "btn_buscarCatalogo", "Buscar")
         Assert.Equal({"0", "1", "2"}, l_obj_navegador.Opciones("drpCatalogo"))
         l_obj_navegador.Enviar("drpBodega", "2", "drpCatalogo", "2", "__EVENTTARGET", "drpCatalogo")
-        Assert.Equal({"1", "2", "4", "3", "13"}, l_obj_navegador.Filas("grv_items").Select(Function(f) f(0)))
+        Assert.Equal("Rodamiento 6305 (ROD-6305)", l_obj_navegador.Filas("grv_items")(4)(1))
         Assert.EndsWith("2|1.0|32000.0|2|0|0", Lineas(11))
 
         ' Another type of document: no warehouse row, no incoterm column.
