@@ -15,14 +15,15 @@ Namespace Global.capadatos.samm_datos
         Public Property a_int_id_empresa As Integer
 
         ''' <summary>Tablas del registro: la primera da el id, las demás lo repiten.</summary>
-        Protected MustOverride ReadOnly Property m_arr_tablas As String()
+        Private ReadOnly m_arr_tablas As String()
 
-        Protected Sub New(ByVal p_int_usuario As Integer)
+        Protected Sub New(ByVal p_int_usuario As Integer, ByVal ParamArray p_arr_tablas As String())
             m_int_usuario = p_int_usuario
+            m_arr_tablas = p_arr_tablas
         End Sub
 
-        Protected Sub New(ByVal p_int_id As Integer, ByVal p_int_usuario As Integer)
-            m_int_usuario = p_int_usuario
+        ''' <summary>Carga la fila p_int_id de cada tabla.</summary>
+        Protected Sub s_cargar(ByVal p_int_id As Integer)
             For Each l_str_tabla As String In m_arr_tablas
                 Dim l_dtt As DataTable = Idae.f_dtt_consultar("select * from " & l_str_tabla & " where id=@p0", Nothing, p_int_id)
                 If l_dtt.Rows.Count > 0 Then

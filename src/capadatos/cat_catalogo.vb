@@ -10,18 +10,17 @@ Namespace Global.capadatos.samm_datos
         Public Property a_int_id_marca As Integer
         Public Property a_dbl_precioVenta As Double
 
-        Protected Overrides ReadOnly Property m_arr_tablas As String()
-            Get
-                Return {"cat_catalogo"}
-            End Get
-        End Property
-
         Public Sub New(ByVal p_int_usuario As Integer)
-            MyBase.New(p_int_usuario)
+            MyBase.New(p_int_usuario, "cat_catalogo")
         End Sub
 
         Public Sub New(ByVal p_int_id As Integer, ByVal p_int_usuario As Integer)
-            MyBase.New(p_int_id, p_int_usuario)
+            MyBase.New(p_int_usuario, "cat_catalogo")
+            s_cargar(p_int_id)
+        End Sub
+
+        Protected Sub New(ByVal p_int_usuario As Integer, ByVal ParamArray p_arr_tablas As String())
+            MyBase.New(p_int_usuario, p_arr_tablas)
         End Sub
 
         Public Shared Function f_dttcat_catalogos(ByVal p_str_filtro As String, ByVal p_str_orden As String, ByVal p_str_campos As String, ByVal p_str_empresa As String) As DataTable

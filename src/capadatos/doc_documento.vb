@@ -11,14 +11,13 @@ Namespace Global.capadatos.samm_datos
         Public Property a_dbl_valorPlaneado As Double
         Public Property a_dbl_valorReal As Double
 
-        Protected Overrides ReadOnly Property m_arr_tablas As String()
-            Get
-                Return {"doc_documento"}
-            End Get
-        End Property
-
         Public Sub New(ByVal p_int_id As Integer, ByVal p_int_usuario As Integer)
-            MyBase.New(p_int_id, p_int_usuario)
+            MyBase.New(p_int_usuario, "doc_documento")
+            s_cargar(p_int_id)
+        End Sub
+
+        Protected Sub New(ByVal p_int_usuario As Integer, ByVal ParamArray p_arr_tablas As String())
+            MyBase.New(p_int_usuario, p_arr_tablas)
         End Sub
     End Class
 End Namespace

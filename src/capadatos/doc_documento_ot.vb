@@ -4,14 +4,9 @@ Namespace Global.capadatos.samm_datos
 
         Public Property a_int_id_equipo As Integer
 
-        Protected Overrides ReadOnly Property m_arr_tablas As String()
-            Get
-                Return {"doc_documento", "[doc_documento.ot]"}
-            End Get
-        End Property
-
         Public Sub New(ByVal p_int_id As Integer, ByVal p_int_usuario As Integer)
-            MyBase.New(p_int_id, p_int_usuario)
+            MyBase.New(p_int_usuario, "doc_documento", "[doc_documento.ot]")
+            s_cargar(p_int_id)
         End Sub
     End Class
 End Namespace

@@ -12,18 +12,13 @@ Namespace Global.capadatos.samm_datos
         Public Property a_int_id_incoterm As Integer
         Public Property a_int_id_itemdocumento_superior As Integer
 
-        Protected Overrides ReadOnly Property m_arr_tablas As String()
-            Get
-                Return {"doc_itemDocumento"}
-            End Get
-        End Property
-
         Public Sub New(ByVal p_int_usuario As Integer)
-            MyBase.New(p_int_usuario)
+            MyBase.New(p_int_usuario, "doc_itemDocumento")
         End Sub
 
         Public Sub New(ByVal p_int_id As Integer, ByVal p_int_usuario As Integer)
-            MyBase.New(p_int_id, p_int_usuario)
+            MyBase.New(p_int_usuario, "doc_itemDocumento")
+            s_cargar(p_int_id)
         End Sub
 
         Public Shared Function f_dttdoc_itemDocumentos(ByVal p_str_filtro As String, ByVal p_str_orden As String, ByVal p_str_campos As String, ByVal p_str_empresa As String) As DataTable

@@ -4,14 +4,9 @@ Namespace Global.capadatos.samm_datos
 
         Public Property a_str_tercero As String
 
-        Protected Overrides ReadOnly Property m_arr_tablas As String()
-            Get
-                Return {"ter_tercero"}
-            End Get
-        End Property
-
         Public Sub New(ByVal p_int_id As Integer, ByVal p_int_usuario As Integer)
-            MyBase.New(p_int_id, p_int_usuario)
+            MyBase.New(p_int_usuario, "ter_tercero")
+            s_cargar(p_int_id)
         End Sub
     End Class
 End Namespace
