@@ -74,11 +74,13 @@ Partial Public Class mob_app_catalogo
                 .a_int_id_familia = CInt(drpFamilia.SelectedValue)
                 .a_int_id_marca = CInt(drpMarca.SelectedValue)
                 lbl_mensaje.Text = .f_strInsertar(f_str_licencia(True), f_str_empresaActual("cat_catalogo"), Nothing)
-                'Creado. Se puede agregar a la nota
-                s_insertarItem(.a_int_id)
-                ' The default Redirect ends the request, so nothing after it runs; the same doc
-                ' value is passed back.
-                Response.Redirect("item.aspx?doc=" & Request.QueryString("doc"))
+                If lbl_mensaje.Text = "" Then
+                    'Creado. Se puede agregar a la nota
+                    s_insertarItem(.a_int_id)
+                    ' The default Redirect ends the request, so nothing after it runs; the same doc
+                    ' value is passed back.
+                    Response.Redirect("item.aspx?doc=" & Request.QueryString("doc"))
+                End If
             End With
         Else
             lbl_mensaje.Text = f_str_textoDesdeArchivoRecurso("res_mensajes", "codigoNoValido") & ": " & strError
