@@ -58,20 +58,20 @@ Partial Class mob_app_item
 
 #Region "./Metodos Propios"
 
-    Private Sub s_controlesEdicion(ByVal t_obj_doc_documento As doc_documento, ByVal p_bol_editar As Boolean)
+    Private Sub s_controlesEdicion(ByVal p_obj_doc_documento As doc_documento, ByVal p_bol_editar As Boolean)
         btnCrear.Visible = p_bol_editar
         drpCatalogo.Visible = p_bol_editar
         btn_buscarCatalogo.Visible = p_bol_editar
         hyp_nuevoRepuesto.Visible = hyp_nuevoRepuesto.Visible And p_bol_editar
 
         Dim dgi_celda As Control
-        For Each dgr_itemAptic As GridViewRow In grv_items.Rows
+        For Each dgr_item As GridViewRow In grv_items.Rows
             '//////////////////////////////////////////////////////////////////////////
             'AQUI SE HABILITAN O DESHABILITAN LOS BOTONES PARA ELIMINAR LAS ACTIVIDADES
             '/////////////////////////////////////////////////////////////////////////
-            dgi_celda = dgr_itemAptic.FindControl("imbEliminar")
+            dgi_celda = dgr_item.FindControl("imbEliminar")
             dgi_celda.Visible = p_bol_editar
-        Next dgr_itemAptic
+        Next dgr_item
 
     End Sub
 
@@ -112,13 +112,13 @@ Partial Class mob_app_item
 #Region "Items"
 
     Private Sub s_cargarItems()
-        Dim v_dct_items As DataTable
+        Dim v_dtt_items As DataTable
         Dim v_obj_doc_documento As New samm_datos.doc_documento(m_int_idDOC, -1)
         If v_obj_doc_documento.a_int_id_tipodocumento = 3 Then
-            v_dct_items = samm_datos.doc_itemDocumento.f_dttdoc_itemDocumentos("cat_catalogo_id_subtipoCatalogo in (select id from cat_subtipoCatalogo where id_tipoCatalogo in (select id from cat_tipoCatalogo where afectaInventario=1)) and id_documento=" & m_int_idDOC, "", _
+            v_dtt_items = samm_datos.doc_itemDocumento.f_dttdoc_itemDocumentos("cat_catalogo_id_subtipoCatalogo in (select id from cat_subtipoCatalogo where id_tipoCatalogo in (select id from cat_tipoCatalogo where afectaInventario=1)) and id_documento=" & m_int_idDOC, "", _
             "id,itemDocumento as item,cantidadPlaneado,cat_catalogo_codigoInventario as catalogo,id_bodega,esUrgente,id_incoterm,id_itemdocumento_superior,id_catalogo,cat_catalogo_id_subtipoCatalogo as id_subtipoCatalogo", web.f_str_empresaActual("doc_itemdocumento"))
         Else
-            v_dct_items = samm_datos.doc_itemDocumento.f_dttdoc_itemDocumentos("id_documento=" & m_int_idDOC, "", _
+            v_dtt_items = samm_datos.doc_itemDocumento.f_dttdoc_itemDocumentos("id_documento=" & m_int_idDOC, "", _
             "id,itemDocumento as item,cantidadPlaneado,cat_catalogo_codigoInventario as catalogo,id_bodega,esUrgente,id_incoterm,id_itemdocumento_superior,id_catalogo,cat_catalogo_id_subtipoCatalogo as id_subtipoCatalogo", web.f_str_empresaActual("doc_itemdocumento"))
         End If
 
@@ -134,35 +134,35 @@ Partial Class mob_app_item
         v_dtc_catalogo.DefaultValue = 0
         m_dtt_items.Columns.Add(v_dtc_catalogo)
 
-        Dim v_dtr_esurgente As New DataColumn("esurgente", GetType(Boolean))
-        v_dtr_esurgente.DefaultValue = False
-        m_dtt_items.Columns.Add(v_dtr_esurgente)
+        Dim v_dtc_esurgente As New DataColumn("esurgente", GetType(Boolean))
+        v_dtc_esurgente.DefaultValue = False
+        m_dtt_items.Columns.Add(v_dtc_esurgente)
 
-        m_dtv_items = New DataView(v_dct_items)
+        m_dtv_items = New DataView(v_dtt_items)
         s_estructuraItem(0, "")
 
         grv_items.DataSource = m_dtt_items
         grv_items.DataBind()
 
-        If v_dct_items.Rows.Count > 0 AndAlso v_dct_items.Rows(0)("id_bodega") > 0 And tr_bodega.Visible Then
-            drpBodega.SelectedValue = v_dct_items.Rows(0)("id_bodega")
+        If v_dtt_items.Rows.Count > 0 AndAlso v_dtt_items.Rows(0)("id_bodega") > 0 And tr_bodega.Visible Then
+            drpBodega.SelectedValue = v_dtt_items.Rows(0)("id_bodega")
         End If
 
         Dim v_dtt_incoterm As DataTable = doc_incoterm.f_dttdoc_incotermes("", "", "id,incoterm", web.f_str_empresaActual("doc_incoterm"))
 
-        Dim v_dbl_documento As New samm_datos.doc_documento(m_int_idDOC, -1)
-        Dim v_obj_tipodocumento As New samm_datos.doc_tipoDocumento(v_dbl_documento.a_int_id_tipodocumento(), 1)
+        Dim v_obj_documento As New samm_datos.doc_documento(m_int_idDOC, -1)
+        Dim v_obj_tipodocumento As New samm_datos.doc_tipoDocumento(v_obj_documento.a_int_id_tipodocumento(), 1)
         If v_obj_tipodocumento.a_bol_mostrarIncoterm Then
 
             For Each row As GridViewRow In grv_items.Rows
-                Dim v_dql_incoterm As DropDownList = row.FindControl("drp_incoterm")
-                v_dql_incoterm.DataSource = v_dtt_incoterm
-                v_dql_incoterm.DataTextField = "incoterm"
-                v_dql_incoterm.DataValueField = "id"
-                v_dql_incoterm.DataBind()
+                Dim v_drp_incoterm As DropDownList = row.FindControl("drp_incoterm")
+                v_drp_incoterm.DataSource = v_dtt_incoterm
+                v_drp_incoterm.DataTextField = "incoterm"
+                v_drp_incoterm.DataValueField = "id"
+                v_drp_incoterm.DataBind()
 
-                v_dql_incoterm.Items.Insert(0, New ListItem("-seleccione-", 0))
-                v_dql_incoterm.SelectedValue = v_dct_items.Select("id=" & m_dtt_items.Rows(row.DataItemIndex())("id"))(0).Item("id_incoterm")
+                v_drp_incoterm.Items.Insert(0, New ListItem("-seleccione-", 0))
+                v_drp_incoterm.SelectedValue = v_dtt_items.Select("id=" & m_dtt_items.Rows(row.DataItemIndex())("id"))(0).Item("id_incoterm")
             Next
             grv_items.Columns(grv_items.Columns.Count - 2).Visible = True
         Else
@@ -172,7 +172,7 @@ Partial Class mob_app_item
         'Seguridad
         Dim v_obj_seguridad As New samm_logica.Seguridad
         v_obj_seguridad.s_setPermisos(samm_web.web.f_str_rolActual)
-        If v_obj_seguridad.f_bol_tienePermisoItemDocumento(v_dbl_documento.a_int_id_tipodocumento, "borrarLinea") Then
+        If v_obj_seguridad.f_bol_tienePermisoItemDocumento(v_obj_documento.a_int_id_tipodocumento, "borrarLinea") Then
             grv_items.Columns(grv_items.Columns.Count - 1).Visible = True
         Else
             grv_items.Columns(grv_items.Columns.Count - 1).Visible = False
@@ -242,20 +242,20 @@ Partial Class mob_app_item
         Dim v_obj_doc_documento As New samm_datos.doc_documento(m_int_idDOC, -1)
         Dim v_obj_tipodocumento As New samm_datos.doc_tipoDocumento(v_obj_doc_documento.a_int_id_tipodocumento(), 1)
         For Each v_dgr_Item As GridViewRow In Me.grv_items.Rows
-            Dim v_dql_incoterm As DropDownList
+            Dim v_drp_incoterm As DropDownList
 
             Dim v_obj_id As Label = CType(v_dgr_Item.FindControl("lbl_id"), Label)
-            Dim v_dtx_cantidad As TextBox = CType(v_dgr_Item.FindControl("txt_cantidad"), TextBox)
-            v_dql_incoterm = CType(v_dgr_Item.FindControl("drp_incoterm"), DropDownList)
+            Dim v_txt_cantidad As TextBox = CType(v_dgr_Item.FindControl("txt_cantidad"), TextBox)
+            v_drp_incoterm = CType(v_dgr_Item.FindControl("drp_incoterm"), DropDownList)
             Dim v_obj_chb_urgente As CheckBox = CType(v_dgr_Item.FindControl("chb_urg"), CheckBox)
 
             Dim v_obj_fila As New samm_datos.doc_itemDocumento(v_obj_id.Text, web.f_int_usuarioActual)
 
-            v_obj_fila.a_dbl_cantidadPlaneado = v_dtx_cantidad.Text
+            v_obj_fila.a_dbl_cantidadPlaneado = v_txt_cantidad.Text
             v_obj_fila.a_int_id_bodega = IIf(tr_bodega.Visible, drpBodega.SelectedValue, 0)
             v_obj_fila.a_bol_esUrgente = v_obj_chb_urgente.Checked
             If (v_obj_tipodocumento.a_bol_mostrarIncoterm()) Then
-                v_obj_fila.a_int_id_incoterm = v_dql_incoterm.SelectedValue
+                v_obj_fila.a_int_id_incoterm = v_drp_incoterm.SelectedValue
             End If
 
             v_obj_fila.f_strActualizar(Nothing)
@@ -268,8 +268,8 @@ Partial Class mob_app_item
 
 
     Protected Sub grv_items_RowDeleting(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.GridViewDeleteEventArgs) Handles grv_items.RowDeleting
-        Dim v_int_idActividad As Integer = CInt(CType(grv_items.Rows(e.RowIndex).FindControl("lbl_id"), Label).Text)
-        s_eliminarItem(v_int_idActividad)
+        Dim v_int_idItem As Integer = CInt(CType(grv_items.Rows(e.RowIndex).FindControl("lbl_id"), Label).Text)
+        s_eliminarItem(v_int_idItem)
         s_cargarItems()
 
     End Sub
