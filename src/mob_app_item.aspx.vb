@@ -151,7 +151,7 @@ Partial Class mob_app_item
         Dim v_dtt_incoterm As DataTable = doc_incoterm.f_dttdoc_incotermes("", "", "id,incoterm", web.f_str_empresaActual("doc_incoterm"))
 
         Dim v_obj_documento As New samm_datos.doc_documento(m_int_idDOC, -1)
-        Dim v_obj_tipodocumento As New samm_datos.doc_tipoDocumento(v_obj_documento.a_int_id_tipodocumento(), 1)
+        Dim v_obj_tipodocumento As New samm_datos.doc_tipoDocumento(v_obj_documento.a_int_id_tipodocumento, 1)
         If v_obj_tipodocumento.a_bol_mostrarIncoterm Then
 
             For Each row As GridViewRow In grv_items.Rows
@@ -162,7 +162,7 @@ Partial Class mob_app_item
                 v_drp_incoterm.DataBind()
 
                 v_drp_incoterm.Items.Insert(0, New ListItem("-seleccione-", 0))
-                v_drp_incoterm.SelectedValue = v_dtt_items.Select("id=" & m_dtt_items.Rows(row.DataItemIndex())("id"))(0).Item("id_incoterm")
+                v_drp_incoterm.SelectedValue = v_dtt_items.Select("id=" & m_dtt_items.Rows(row.DataItemIndex)("id"))(0).Item("id_incoterm")
             Next
             grv_items.Columns(grv_items.Columns.Count - 2).Visible = True
         Else
@@ -192,10 +192,10 @@ Partial Class mob_app_item
         p_str_texto = Replace(p_str_texto, "'", "''")
         Dim v_dtt_catalogos As DataTable = samm_datos.cat_catalogo.f_dttcat_catalogos("codigoInventario like '%" & p_str_texto & "%' and id_subtipoCatalogo in (select id from cat_subtipoCatalogo where id_tipoCatalogo in (select id from cat_tipoCatalogo where afectaInventario=1))", "", "id,codigoInventario + ' - ' + catalogo as catalogo", web.f_str_empresaActual("cat_catalogo"))
 
-        If v_dtt_catalogos.Rows.Count() = 0 Then
+        If v_dtt_catalogos.Rows.Count = 0 Then
             v_dtt_catalogos = samm_datos.cat_catalogo.f_dttcat_catalogos("catalogo_codigo like '%" & p_str_texto & "%' and id_subtipoCatalogo in (select id from cat_subtipoCatalogo where id_tipoCatalogo in (select id from cat_tipoCatalogo where afectaInventario=1))", "", "id,codigoInventario + ' - ' + catalogo as catalogo", web.f_str_empresaActual("cat_catalogo"))
 
-            If v_dtt_catalogos.Rows.Count() = 0 Then
+            If v_dtt_catalogos.Rows.Count = 0 Then
                 v_dtt_catalogos = samm_datos.cat_catalogo.f_dttcat_catalogos("catalogo like '%" & p_str_texto & "%' and id_subtipoCatalogo in (select id from cat_subtipoCatalogo where id_tipoCatalogo in (select id from cat_tipoCatalogo where afectaInventario=1))", "", "id,codigoInventario + ' - ' + catalogo as catalogo", web.f_str_empresaActual("cat_catalogo"))
             End If
         End If
@@ -240,7 +240,7 @@ Partial Class mob_app_item
 
     Private Sub s_guardarItems(ByVal p_int_idDOC As Integer)
         Dim v_obj_doc_documento As New samm_datos.doc_documento(m_int_idDOC, -1)
-        Dim v_obj_tipodocumento As New samm_datos.doc_tipoDocumento(v_obj_doc_documento.a_int_id_tipodocumento(), 1)
+        Dim v_obj_tipodocumento As New samm_datos.doc_tipoDocumento(v_obj_doc_documento.a_int_id_tipodocumento, 1)
         For Each v_dgr_Item As GridViewRow In Me.grv_items.Rows
             Dim v_drp_incoterm As DropDownList
 
@@ -254,7 +254,7 @@ Partial Class mob_app_item
             v_obj_fila.a_dbl_cantidadPlaneado = v_txt_cantidad.Text
             v_obj_fila.a_int_id_bodega = IIf(tr_bodega.Visible, drpBodega.SelectedValue, 0)
             v_obj_fila.a_bol_esUrgente = v_obj_chb_urgente.Checked
-            If (v_obj_tipodocumento.a_bol_mostrarIncoterm()) Then
+            If v_obj_tipodocumento.a_bol_mostrarIncoterm Then
                 v_obj_fila.a_int_id_incoterm = v_drp_incoterm.SelectedValue
             End If
 
