@@ -114,7 +114,7 @@ Partial Class mob_app_item
     Private Sub s_cargarItems()
         Dim v_dtt_items As DataTable
         Dim v_obj_doc_documento As New samm_datos.doc_documento(m_int_idDOC, -1)
-        If v_obj_doc_documento.a_int_id_tipodocumento = 3 Then
+        If v_obj_doc_documento.a_int_id_tipodocumento = enu_tiposDocumentos.Requisicion Then
             v_dtt_items = samm_datos.doc_itemDocumento.f_dttdoc_itemDocumentos("cat_catalogo_id_subtipoCatalogo in (select id from cat_subtipoCatalogo where id_tipoCatalogo in (select id from cat_tipoCatalogo where afectaInventario=1)) and id_documento=" & m_int_idDOC, "", _
             "id,itemDocumento as item,cantidadPlaneado,cat_catalogo_codigoInventario as catalogo,id_bodega,esUrgente,id_incoterm,id_itemdocumento_superior,id_catalogo,cat_catalogo_id_subtipoCatalogo as id_subtipoCatalogo", web.f_str_empresaActual("doc_itemdocumento"))
         Else
